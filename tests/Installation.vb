@@ -30,9 +30,14 @@ Public Class Installation
         Run("xdotool", "search --onlyvisible --name ""^" & button & "$"" mousemove --window %1 5 5 click 1")
     End Sub
 
-    ' Closes the main window the way the window manager's close button does.
-    Public Sub CloseWindow()
-        Run("wmctrl", "-c """ & Title & """")
+    ' Closes the main window the way the window manager's close button does, and answers the
+    ' question it asks. A close can miss while a dialog that just closed still has the focus.
+    Public Sub CloseAndAnswer(ByVal button As String)
+        For attempt As Integer = 1 To 3
+            Run("wmctrl", "-c """ & Title & """")
+            If Shows(button, 3) Then Exit For
+        Next
+        ClickOn(button)
     End Sub
 
     Private Function Run(ByVal command As String, ByVal arguments As String, Optional ByVal seconds As Integer = 10) As Integer

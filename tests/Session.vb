@@ -26,16 +26,12 @@ Public Class Session
     ReadOnly Answerer As New Timer With {.Interval = 50}
 
     Public Sub New(ByVal ParamArray answers() As String)
-        Answer(answers)
-        AddHandler Answerer.Tick, AddressOf AnswerDialogs
-        Answerer.Start()
-        Form.Show()
-    End Sub
-
-    Public Sub Answer(ByVal ParamArray answers() As String)
         For Each reply As String In answers
             Me.Answers.Enqueue(reply)
         Next
+        AddHandler Answerer.Tick, AddressOf AnswerDialogs
+        Answerer.Start()
+        Form.Show()
     End Sub
 
     ' A dialog with no answer left gets its first button, and its message still shows in Dialogs.
