@@ -14,7 +14,7 @@ Public Class DatabaseTests
             Assert.Equal(0, user.Find(Of ComboBox)("CarComboBox").SelectedIndex)
             Assert.Equal(Session.Defaults, user.Viewpoint())
             user.Choose("CarComboBox", 2)
-            Assert.Equal(" 20, 70, 30, 40, 50, 200", user.Viewpoint())
+            Assert.Equal(Session.Changed, user.Viewpoint())
             Assert.Equal({"Fore/Aft:  30", "Left/Right:  20", "Up/Down:  20", "FOV:  100", "Look Left/Right:  90", "Vertical Tilt: -15"},
                          user.ViewpointLabels())
             user.Choose("ModComboBox", 4)
@@ -116,7 +116,7 @@ Public Class DatabaseTests
             user.Choose("ModComboBox", 12)
             Assert.Equal({"B1", "B2", "B3"}, user.Items("CarComboBox"))
             user.Choose("CarComboBox", 1)
-            Assert.Equal(" 20, 70, 30, 40, 50, 200", user.Viewpoint())
+            Assert.Equal(Session.Changed, user.Viewpoint())
         End Using
     End Sub
 

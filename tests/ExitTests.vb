@@ -33,7 +33,7 @@ Public Class ExitTests
         Using user As New Session()
             Assert.Equal("Test Mod", user.Items("ModComboBox")(12))
             Assert.Equal("Car B", user.Find(Of ComboBox)("CarComboBox").SelectedItem)
-            Assert.Equal(" 20, 70, 30, 40, 50, 200", user.Viewpoint())
+            Assert.Equal(Session.Changed, user.Viewpoint())
             Assert.False(user.Find(Of CheckBox)("CheckBox1").Checked)
         End Using
     End Sub

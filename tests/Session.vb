@@ -18,6 +18,7 @@ Public Class Session
     Public Const PatchName As String = "77E Head Movement v3.0.xml"
     Public Const Marker As String = "***Head Positions and Viewpoint Angles***"
     Public Const Defaults As String = " 40, 50, 40, 18, 25, 122"
+    Public Const Changed As String = " 20, 70, 30, 40, 50, 200"
 
     Public ReadOnly Form As New Form1
     Public ReadOnly Dialogs As New List(Of String)
@@ -118,7 +119,7 @@ Public Class Session
         lines.Add(marker)
         For modIndex As Integer = 0 To 11 + userMods.Length
             For car As Integer = 0 To 30
-                lines.Add(If(modIndex = modID AndAlso car = carID, " 20, 70, 30, 40, 50, 200", Defaults))
+                lines.Add(If(modIndex = modID AndAlso car = carID, Changed, Defaults))
             Next
         Next
         Return String.Join(vbLf, lines) & vbLf

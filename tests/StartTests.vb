@@ -41,7 +41,7 @@ Public Class StartTests
             Assert.Equal(12, user.Find(Of ComboBox)("ModComboBox").SelectedIndex)
             Assert.Equal({"Car A", "Car B"}, user.Items("CarComboBox"))
             Assert.Equal("Car B", user.Find(Of ComboBox)("CarComboBox").SelectedItem)
-            Assert.Equal(" 20, 70, 30, 40, 50, 200", user.Viewpoint())
+            Assert.Equal(Session.Changed, user.Viewpoint())
             Assert.Equal({"Fore/Aft:  30", "Left/Right:  20", "Up/Down:  20", "FOV:  100", "Look Left/Right:  90", "Vertical Tilt: -15"},
                          user.ViewpointLabels())
             Assert.Equal({True, False, True}, {user.Find(Of CheckBox)("CheckBox1").Checked, user.Find(Of CheckBox)("CheckBox2").Checked, user.Find(Of CheckBox)("CheckBox3").Checked})
