@@ -288,10 +288,10 @@ Public Class Form1
             CarComboBox.Items.Add(ChassisNames(ModID, id))
         Next
         ' A CarID carried over from another mod can be past this mod's car count. The selection
-        ' then falls back to the first car.
+        ' then falls back to the first car, or to none when the mod has no cars.
         If CarID < CarNumbers(ModID) Then
             CarComboBox.SelectedIndex = CarID
-        Else
+        ElseIf CarNumbers(ModID) > 0 Then
             CarComboBox.SelectedIndex = 0
         End If
         CarComboBox.SelectedText = ChassisNames(ModID, CarID)

@@ -92,6 +92,10 @@ Public Class DatabaseTests
             user.Click("btnModAdd")
             Assert.Equal({"You Cannot Add Another Car To This Mod.  The Limit Is 31."}, user.Dialogs)
             Assert.Equal(13, user.Items("ModComboBox").Length)
+            user.Find(Of TextBox)("TextBox5").Text = ""
+            user.Click("btnModAdd")
+            user.Choose("ModComboBox", 13)
+            Assert.Empty(user.Items("CarComboBox"))
         End Using
     End Sub
 
