@@ -422,9 +422,9 @@ Public Class Form1
 
         For index = 0 To XMLFile.GetUpperBound(0)
             If InStr(XMLFile(index), "00A0D4F4", CompareMethod.Text) Then
-                ' This entry and the next are left unchanged when CheckBox2 is clear. Only
-                ' CheckBox2 decides that, not CheckBox3.
-                If CheckBox2.Checked = False Then
+                ' This entry and the next are left unchanged when CheckBox3, which enables their
+                ' sliders, is clear.
+                If CheckBox3.Checked = False Then
                 Else
                     Dim value As Single
                     ' The default 50 gives 50 / 100 * MaxStrength = 0.5.
@@ -437,7 +437,7 @@ Public Class Form1
 
         For index = 0 To XMLFile.GetUpperBound(0)
             If InStr(XMLFile(index), "00A0D4F8", CompareMethod.Text) Then
-                If CheckBox2.Checked = False Then
+                If CheckBox3.Checked = False Then
                 Else
                     Dim value As Single
                     ' The default 50 gives 50 / 100 * MaxSpeed = 0.25.
@@ -825,9 +825,9 @@ Public Class Form1
                         HeadPsn(ID, CarIdx, 0) = VScrollBar1.Value
                         HeadPsn(ID, CarIdx, 1) = HScrollBar2.Value
                         HeadPsn(ID, CarIdx, 2) = VScrollBar2.Value
-                        HeadPsn(ID, ID, 3) = HScrollBar6.Value
-                        HeadPsn(ID, ID, 4) = HScrollBar5.Value
-                        HeadPsn(ID, ID, 5) = VScrollBar3.Value
+                        HeadPsn(ID, CarIdx, 3) = HScrollBar6.Value
+                        HeadPsn(ID, CarIdx, 4) = HScrollBar5.Value
+                        HeadPsn(ID, CarIdx, 5) = VScrollBar3.Value
                     Next
                 Next
                 Dirty1 = False
@@ -857,7 +857,8 @@ Public Class Form1
                 VerticalTilt = Math.Round((-25 + ((300 - VScrollBar3.Value) / 300) * 30), 1)
                 Label14.Text = "Vertical Tilt: " & VerticalTilt
                 BtnSavePatch.Show()
-                Dirty1 = True
+                Dirty1 = False
+                Dirty2 = True
         End Select
     End Sub
 
