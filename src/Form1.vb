@@ -59,11 +59,11 @@ Public Class Form1
     ''' </summary>
     Dim XMLFile(0) As String
     ''' <summary>
-    ''' Dirty1 marks viewpoint slider changes not yet stored in the database. Dirty2 marks changes
-    ''' not yet written to the patch.
+    ''' DatabaseDirty marks viewpoint slider changes not yet stored in the database. PatchDirty
+    ''' marks changes not yet written to the patch.
     ''' </summary>
-    Dim Dirty1 As Boolean
-    Dim Dirty2 As Boolean
+    Dim DatabaseDirty As Boolean
+    Dim PatchDirty As Boolean
     Dim GPLSecretsPath As String
 
     Private Sub Form_Load(ByVal sender As Object, _
@@ -243,8 +243,8 @@ Public Class Form1
         ' This must come after the combo boxes are filled. Setting their SelectedIndex can raise
         ' the SelectedIndexChanged handlers, which show this button.
         BtnSavePatch.Hide()
-        Dirty1 = False
-        Dirty2 = False
+        DatabaseDirty = False
+        PatchDirty = False
 
     End Sub
     ''' <summary>
@@ -522,7 +522,7 @@ Public Class Form1
         SaveXMLFile()
 
         BtnSavePatch.Hide()
-        Dirty2 = False
+        PatchDirty = False
     End Sub
 
     Private Sub SaveXMLFile()
@@ -616,7 +616,7 @@ Public Class Form1
     Private Sub Form_Exit(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.FormClosing
 
         'Are you sure that you want to exit dialog box
-        If Dirty2 Then
+        If PatchDirty Then
             ' Only unsaved patch changes are asked about. Unsaved database changes on the
             ' viewpoint tab are not.
             If MessageBox.Show("You Have Unsaved PATCH Changes Pending.  Do You Still Want To Exit?", "", _
@@ -726,9 +726,9 @@ Public Class Form1
 
         End Select
         BtnSavePatch.Show()
-        ' A check box change affects only the patch, not the viewpoint database, so Dirty1 is left
-        ' alone.
-        Dirty2 = True
+        ' A check box change affects only the patch, not the viewpoint database, so DatabaseDirty is
+        ' left alone.
+        PatchDirty = True
     End Sub
 
     Private Sub HScrollBar_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) _
@@ -757,9 +757,10 @@ Public Class Form1
                 Label16.Text = "FOV: " & Str(60 + (HScrollBar6.Value / 50) * 50)
         End Select
         BtnSavePatch.Show()
-        ' A slider change is pending both for the database (Dirty1) and for the patch (Dirty2).
-        Dirty1 = True
-        Dirty2 = True
+        ' A slider change is pending both for the database (DatabaseDirty) and for the patch
+        ' (PatchDirty).
+        DatabaseDirty = True
+        PatchDirty = True
     End Sub
 
     Private Sub VScrollBar_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) _
@@ -781,8 +782,8 @@ Public Class Form1
                 Label14.Text = "Vertical Tilt: " & VerticalTilt
         End Select
         BtnSavePatch.Show()
-        Dirty1 = True
-        Dirty2 = True
+        DatabaseDirty = True
+        PatchDirty = True
     End Sub
 
     Private Sub BtnViewpointSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
@@ -804,9 +805,9 @@ Public Class Form1
                 HeadPsn(ModID, CarID, 4) = HScrollBar5.Value
                 HeadPsn(ModID, CarID, 5) = VScrollBar3.Value
 
-                ' Storing into the database clears only Dirty1. The patch still needs Save To
-                ' Patch.
-                Dirty1 = False
+                ' Storing into the database clears only DatabaseDirty. The patch still needs Save
+                ' To Patch.
+                DatabaseDirty = False
             Case "BtnSaveCars"
                 'copy movement psn and glance veiwpoint angles to all cars in the selected mod
                 For CarIdx = 0 To CarNumbers(ModID) - 1
@@ -817,7 +818,7 @@ Public Class Form1
                     HeadPsn(ModID, CarIdx, 4) = HScrollBar5.Value
                     HeadPsn(ModID, CarIdx, 5) = VScrollBar3.Value
                 Next
-                Dirty1 = False
+                DatabaseDirty = False
             Case "BtnSaveMods"
                 'copy movement psn and glance veiwpoint angles to all cars in all mods
                 For ID = 0 To NumOfMods - 1
@@ -830,7 +831,7 @@ Public Class Form1
                         HeadPsn(ID, CarIdx, 5) = VScrollBar3.Value
                     Next
                 Next
-                Dirty1 = False
+                DatabaseDirty = False
             Case "BtnRevert"
                 'Revert To Default (77E) Values
                 HeadPsn(ModID, CarID, 0) = 40
@@ -857,8 +858,8 @@ Public Class Form1
                 VerticalTilt = Math.Round((-25 + ((300 - VScrollBar3.Value) / 300) * 30), 1)
                 Label14.Text = "Vertical Tilt: " & VerticalTilt
                 BtnSavePatch.Show()
-                Dirty1 = False
-                Dirty2 = True
+                DatabaseDirty = False
+                PatchDirty = True
         End Select
     End Sub
 
@@ -869,14 +870,14 @@ Public Class Form1
         'Are you sure that you want to leave dialog box
         '3rd TabPage is 2 (0 based index)
         'Cockpit Viewpoint Movement DATABASE Tab
-        If (TabControl1.SelectedIndex = 2) And Dirty1 Then
+        If (TabControl1.SelectedIndex = 2) And DatabaseDirty Then
             If MessageBox.Show("You Have Unsaved Cockpit Viewpoint Position DATABASE Changes Pending.  Do You Still Want To Leave?", "", _
             MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.No Then
                 e.Cancel = True
             Else
                 ' Leaving anyway drops the pending flag without storing the slider values in the
                 ' database.
-                Dirty1 = False
+                DatabaseDirty = False
             End If
         End If
     End Sub
