@@ -695,7 +695,7 @@ Public Class Form1
     ''' Shared by all three check boxes. CheckBox1 has no controls to enable, so it only falls
     ''' through to marking the patch as changed.
     ''' </summary>
-    Private Sub CheckBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Private Sub CheckBox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
     Handles CheckBox1.Click, CheckBox2.Click, CheckBox3.Click
 
         Dim MyCheckBox As CheckBox
