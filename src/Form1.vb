@@ -265,11 +265,6 @@ Public Class Form1
         Return InputString
     End Function
 
-    Private Sub Form1_Resize(ByVal sender As Object, _
-            ByVal e As System.EventArgs) Handles Me.Resize
-        rs.ResizeAllControls(Me)
-    End Sub
-
     Private Sub InitModComboBox()
         Dim id As Integer
         ModComboBox.Items.Clear()
