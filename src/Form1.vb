@@ -524,7 +524,6 @@ Public Class Form1
         Dim index As Integer
         Dim count As Integer
         'savings the settings to the patch files in the modphysics directories and GPL secrets directory (if specified)
-        Dim ModsDirectory As String
         Dim strExeFilePath As String = Application.StartupPath
         ' Mod folders are looked for beside the program's own folder, under its parent.
         Dim DirectoryName As String = Directory.GetParent(strExeFilePath).FullName 'This is the directory containing the mods and GPLSecrets directories.
