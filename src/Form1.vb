@@ -141,10 +141,10 @@ Public Class Form1
             End If
             'Read Head Positions and Glance Viewpoint Angles
             For ID = 0 To NumOfMods - 1
-                ' Each mod always has MaxNumOfMods + 1 = 31 rows, whatever its real car count.
+                ' Each mod always has MaxNumOfChassis = 31 rows, whatever its real car count.
                 ' Form_Exit writes the same number, and the two bounds must stay equal or the file
                 ' reads out of step.
-                For ChassisID = 0 To MaxNumOfMods
+                For ChassisID = 0 To MaxNumOfChassis - 1
                     line = MyFile.ReadLine()
                     Dim index As Integer
                     index = InStr(line, ",", CompareMethod.Text)
@@ -189,7 +189,7 @@ Public Class Form1
             ' Only the built-in mods get defaults. The values show as fore/aft 10, left/right 0,
             ' up/down 10, FOV 78, look 45 and tilt -7.2.
             For ID = 0 To GPL2020Demo
-                For ChassisID = 0 To MaxNumOfMods
+                For ChassisID = 0 To MaxNumOfChassis - 1
                     HeadPsn(ID, ChassisID, 0) = 40
                     HeadPsn(ID, ChassisID, 1) = 50
                     HeadPsn(ID, ChassisID, 2) = 40
@@ -649,7 +649,7 @@ Public Class Form1
         For cntmod = 0 To (NumOfMods - 1)
             ' Row count must match the reader in Form_Load (31 per mod). Str puts a leading space
             ' before non-negative numbers, which CInt accepts on reading.
-            For cntcar = 0 To MaxNumOfMods
+            For cntcar = 0 To MaxNumOfChassis - 1
                 line = Str(HeadPsn(cntmod, cntcar, 0)) & "," & Str(HeadPsn(cntmod, cntcar, 1)) & "," & Str(HeadPsn(cntmod, cntcar, 2)) & "," & Str(HeadPsn(cntmod, cntcar, 3)) & "," & Str(HeadPsn(cntmod, cntcar, 4)) & "," & Str(HeadPsn(cntmod, cntcar, 5))
                 file1.WriteLine(line)
             Next
