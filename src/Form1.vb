@@ -232,7 +232,7 @@ Public Class Form1
         ' Displays 60 + v degrees. The default 18 shows 78.
         Label16.Text = "FOV: " & Str(60 + (HScrollBar6.Value / 50) * 50)
         HScrollBar5.Value = HeadPsn(ModID, CarID, 4)
-        Label15.Text = "Look Left/Right: " & Str(Math.Round(((HScrollBar5.Value / 100) * 180), 0))
+        Label15.Text = "Look Left/Right: " & Str(Math.Round(((HScrollBar5.Value / 100) * MaxLookAngle), 0))
         VScrollBar3.Value = HeadPsn(ModID, CarID, 5)
         Dim VerticalTilt As Single
         ' Rounded to one decimal for display. The raw value is still the one saved to the patch.
@@ -310,7 +310,7 @@ Public Class Form1
         HScrollBar6.Value = HeadPsn(ModID, CarID, 3)
         Label16.Text = "FOV: " & Str(60 + (HScrollBar6.Value / 50) * 50)
         HScrollBar5.Value = HeadPsn(ModID, CarID, 4)
-        Label15.Text = "Look Left/Right: " & Str(Math.Round(((HScrollBar5.Value / 100) * 180), 0))
+        Label15.Text = "Look Left/Right: " & Str(Math.Round(((HScrollBar5.Value / 100) * MaxLookAngle), 0))
         VScrollBar3.Value = HeadPsn(ModID, CarID, 5)
         VerticalTilt = Math.Round(-25 + ((300 - VScrollBar3.Value) / 300) * 30, 1)
         Label14.Text = "Vertical Tilt: " & VerticalTilt
@@ -745,7 +745,7 @@ Public Class Form1
                 Label13.Text = "Speed: " & Str(MyControl.Value) & "%"
             Case "HScrollBar5"
                 'cockpit viewpoint look left/right
-                Label15.Text = "Look Left/Right: " & Str(Math.Round(((MyControl.Value / 100) * 180), 0))
+                Label15.Text = "Look Left/Right: " & Str(Math.Round(((MyControl.Value / 100) * MaxLookAngle), 0))
             Case "HScrollBar6"
                 'cockpit viewpoint field of view
                 Label16.Text = "FOV: " & Str(60 + (HScrollBar6.Value / 50) * 50)
@@ -847,7 +847,7 @@ Public Class Form1
                 Label3.Text = "Up/Down: " & Str(50 - VScrollBar2.Value)
                 Label4.Text = "Left/Right: " & Str(-50 + HScrollBar2.Value)
                 Label16.Text = "FOV: " & Str(60 + (HScrollBar6.Value / 50) * 50)
-                Label15.Text = "Look Left/Right: " & Str(Math.Round(((HScrollBar5.Value / 100) * 180), 0))
+                Label15.Text = "Look Left/Right: " & Str(Math.Round(((HScrollBar5.Value / 100) * MaxLookAngle), 0))
                 Dim VerticalTilt As Single
                 VerticalTilt = Math.Round((-25 + ((300 - VScrollBar3.Value) / 300) * 30), 1)
                 Label14.Text = "Vertical Tilt: " & VerticalTilt
