@@ -1164,8 +1164,8 @@ Public Class Form1
         ' index of the old last mod. Every slot from ModID up to it moves down by one.
         LastModID = DeleteModComboBox.Items.Count - 1
         If ModID < LastModID Then 'If it is not the last item in the list
-            For CarID = ModID To LastModID - 1 'Don't copy the last item into the current item
-                ModNames(CarID) = ModNames(CarID + 1)
+            For ID = ModID To LastModID - 1 'Don't copy the last item into the current item
+                ModNames(ID) = ModNames(ID + 1)
             Next
         Else 'If it is the last item in the list
             ModNames(ModID) = ""
@@ -1184,32 +1184,32 @@ Public Class Form1
         End If
 
         If ModID < LastModID Then 'If it is not the last item in the list
-            For CarID = ModID To LastModID - 1 'Don't copy the last item into the current item
-                PhysicsDirectoryNames(CarID) = PhysicsDirectoryNames(CarID + 1)
+            For ID = ModID To LastModID - 1 'Don't copy the last item into the current item
+                PhysicsDirectoryNames(ID) = PhysicsDirectoryNames(ID + 1)
             Next
         Else 'If it is the last item in the list
             PhysicsDirectoryNames(ModID) = ""
         End If
 
         If ModID < LastModID Then 'If it is not the last item in the list
-            For CarID = ModID To LastModID - 1 'Don't copy the last item into the current item
-                For ID = 0 To CarNumbers(CarID + 1) - 1
-                    HeadPsn(CarID, ID, 0) = HeadPsn(CarID + 1, ID, 0)
-                    HeadPsn(CarID, ID, 1) = HeadPsn(CarID + 1, ID, 1)
-                    HeadPsn(CarID, ID, 2) = HeadPsn(CarID + 1, ID, 2)
-                    HeadPsn(CarID, ID, 3) = HeadPsn(CarID + 1, ID, 3)
-                    HeadPsn(CarID, ID, 4) = HeadPsn(CarID + 1, ID, 4)
-                    HeadPsn(CarID, ID, 5) = HeadPsn(CarID + 1, ID, 5)
+            For ID = ModID To LastModID - 1 'Don't copy the last item into the current item
+                For CarID = 0 To CarNumbers(ID + 1) - 1
+                    HeadPsn(ID, CarID, 0) = HeadPsn(ID + 1, CarID, 0)
+                    HeadPsn(ID, CarID, 1) = HeadPsn(ID + 1, CarID, 1)
+                    HeadPsn(ID, CarID, 2) = HeadPsn(ID + 1, CarID, 2)
+                    HeadPsn(ID, CarID, 3) = HeadPsn(ID + 1, CarID, 3)
+                    HeadPsn(ID, CarID, 4) = HeadPsn(ID + 1, CarID, 4)
+                    HeadPsn(ID, CarID, 5) = HeadPsn(ID + 1, CarID, 5)
                 Next
             Next
         Else 'If it is the last item in the list
-            For ID = 0 To CarNumbers(ModID) - 1
-                HeadPsn(ModID, ID, 0) = 0
-                HeadPsn(ModID, ID, 1) = 0
-                HeadPsn(ModID, ID, 2) = 0
-                HeadPsn(ModID, ID, 3) = 0
-                HeadPsn(ModID, ID, 4) = 0
-                HeadPsn(ModID, ID, 5) = 0
+            For CarID = 0 To CarNumbers(ModID) - 1
+                HeadPsn(ModID, CarID, 0) = 0
+                HeadPsn(ModID, CarID, 1) = 0
+                HeadPsn(ModID, CarID, 2) = 0
+                HeadPsn(ModID, CarID, 3) = 0
+                HeadPsn(ModID, CarID, 4) = 0
+                HeadPsn(ModID, CarID, 5) = 0
             Next
         End If
 
@@ -1217,8 +1217,8 @@ Public Class Form1
         ' CarNumbers(ID + 1) as the car count of the slot being moved, and shifting it earlier
         ' would give them the next mod's count.
         If ModID < LastModID Then 'If it is not the last item in the list
-            For CarID = ModID To LastModID - 1 'Don't copy the last item into the current item
-                CarNumbers(CarID) = CarNumbers(CarID + 1)
+            For ID = ModID To LastModID - 1 'Don't copy the last item into the current item
+                CarNumbers(ID) = CarNumbers(ID + 1)
             Next
         Else 'If it is the last item in the list
             CarNumbers(ModID) = 0
